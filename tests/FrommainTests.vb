@@ -45,6 +45,12 @@ Public Class FrommainTests
         Raise(form, "KeyDown", New KeyEventArgs(key))
     End Sub
 
+    Private Sub AssertShows(code As String, scans As String, successes As String)
+        Assert.Equal(code, Shown("textBox1"))
+        Assert.Equal(scans, Shown("labelSum"))
+        Assert.Equal(successes, Shown("labelSuccess"))
+    End Sub
+
     <Fact>
     Public Sub Start_MainRunsTheWindowWithTheModuleOnAndZeroCounters()
         File.WriteAllText(scanFile, "A")
@@ -68,9 +74,7 @@ Public Class FrommainTests
     Public Sub SingleScanByPicture_ShowsTheCodeAndCountsAScanAndASuccess()
         Open()
         Scan(Text.Encoding.UTF8.GetBytes("ABC 123"))
-        Assert.Equal("ABC 123", Shown("textBox1"))
-        Assert.Equal("1", Shown("labelSum"))
-        Assert.Equal("1", Shown("labelSuccess"))
+        AssertShows("ABC 123", "1", "1")
     End Sub
 
     <Fact>
@@ -78,9 +82,7 @@ Public Class FrommainTests
         Open()
         Scan(Text.Encoding.UTF8.GetBytes("A"))
         Scan(New Byte() {})
-        Assert.Equal("", Shown("textBox1"))
-        Assert.Equal("2", Shown("labelSum"))
-        Assert.Equal("1", Shown("labelSuccess"))
+        AssertShows("", "2", "1")
 
         form.Controls("labelSum").Text = "x"
         Scan(Text.Encoding.UTF8.GetBytes("A"))
@@ -127,9 +129,7 @@ Public Class FrommainTests
         Raise(TimerScan(), "Tick", EventArgs.Empty)
         File.WriteAllText(scanFile, "B")
         Raise(TimerScan(), "Tick", EventArgs.Empty)
-        Assert.Equal("B", Shown("textBox1"))
-        Assert.Equal("2", Shown("labelSum"))
-        Assert.Equal("2", Shown("labelSuccess"))
+        AssertShows("B", "2", "2")
     End Sub
 
     <Fact>
