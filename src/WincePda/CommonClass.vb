@@ -49,7 +49,7 @@ Namespace WincePda
 		''' </summary>
 		''' <param name="fileName">文件全名</param>
 		''' <param name="isLargeIcon">是否为大图标</param>
-		''' <returns>传回图标</returns>
+		''' <returns>传回图标；取不到时为 Nothing</returns>
 		Public Shared Function GetIcon(ByVal fileName As String, ByVal isLargeIcon As Boolean) As Icon
 			Dim hImg As IntPtr
 
@@ -64,6 +64,11 @@ Namespace WincePda
 				'        //如果需要小图标
 				hImg = SHGetFileInfo(fileName, 0, sfi, _
 					CUInt(Marshal.SizeOf(sfi)), SHGFI_ICON Or SHGFI_SMALLICON)
+			End If
+
+			' No icon was retrieved: the handle stays zero.
+			If sfi.hIcon = IntPtr.Zero Then
+				Return Nothing
 			End If
 
 			' The icon is cloned so the returned Icon stays usable after the native handle is
