@@ -73,12 +73,12 @@ Namespace WincePda
 
 			' The icon is cloned so the returned Icon stays usable after the native handle is
 			' destroyed below.
-			Dim icon__1 As Icon = TryCast(Icon.FromHandle(sfi.hIcon).Clone(), Icon)
+			Dim iconCopy As Icon = TryCast(Icon.FromHandle(sfi.hIcon).Clone(), Icon)
 
 			' This must run after the clone; the caller receives only the copy.
 			DestroyIcon(sfi.hIcon)
 
-			Return icon__1
+			Return iconCopy
 		End Function
 		Private Const filePath As String = "\Windows\Barcodebeep.wav"
 
