@@ -37,7 +37,7 @@ Partial Public Class Frommain
         Else
             timerScan.Enabled = False
             ' The totals are shown before they are zeroed below.
-            MessageBox.Show("请记录测试信息内容." & Chr(10) & "" + "扫描次数" & Me.labelSum.Text & Chr(10) & "" + "成功" & Me.labelSuccess.Text, "提示", MessageBoxButtons.OK, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+            MessageBox.Show("请记录测试信息内容." & vbLf & "扫描次数" & Me.labelSum.Text & vbLf & "成功" & Me.labelSuccess.Text, "提示", MessageBoxButtons.OK, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
             Me.label10.Text = "模式：单一扫描"
             Me.labelSum.Text = "0"
             Me.labelSuccess.Text = "0"
