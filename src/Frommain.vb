@@ -22,7 +22,7 @@ Partial Public Class Frommain
 	End Sub 'New
 
 
-    Private Sub checkBox1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles checkBox1.Click
+    Private Sub checkBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles checkBox1.Click
         If checkBox1.Checked Then
             If MessageBox.Show("开启连续扫描？", "提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) <> DialogResult.OK Then
                 checkBox1.Checked = False
@@ -133,7 +133,7 @@ Partial Public Class Frommain
     ''' <summary>
     ''' This must stay in step with pictureBox2_Click.
     ''' </summary>
-    Private Sub timerScan_Tick_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timerScan.Tick
+    Private Sub timerScan_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timerScan.Tick
         Me.code_length = 0
         Me.textBox1.Text = getCodeByEncode(Me.comboBox1.SelectedIndex)
         Try
