@@ -1,6 +1,7 @@
 ''' <summary>
-''' One test a job of Frommain, then the rules the jobs rest on. The scan module is the stand-in
-''' from stubs/, which reads the code in front of the scanner from DEVICEAPI_SCAN_FILE.
+''' Tests of Frommain: start, scans, keys, encodings and exit, and the counting rules. The scan
+''' module is the stand-in from stubs/, which reads the code in front of the scanner from
+''' DEVICEAPI_SCAN_FILE.
 ''' </summary>
 Public Class FrommainTests
     Implements IDisposable
