@@ -55,13 +55,13 @@ Namespace WincePda
 
 			Dim sfi As New SHFILEINFO()
 
-			' //使用SHGetFileInfo方法取得图标的句柄，并存放在SHFILEINFO结构实例中
+			' 使用SHGetFileInfo方法取得图标的句柄，并存放在SHFILEINFO结构实例中
 			If isLargeIcon Then
-				'        //如果需要大图标
+				' 如果需要大图标
 				hImg = SHGetFileInfo(fileName, 0, sfi, _
 					CUInt(Marshal.SizeOf(sfi)), SHGFI_ICON Or SHGFI_LARGEICON)
 			Else
-				'        //如果需要小图标
+				' 如果需要小图标
 				hImg = SHGetFileInfo(fileName, 0, sfi, _
 					CUInt(Marshal.SizeOf(sfi)), SHGFI_ICON Or SHGFI_SMALLICON)
 			End If
